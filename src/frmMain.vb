@@ -503,7 +503,7 @@ Public Class frmMain
 
     End Function
 
-    Private Sub cmdSetSDCard_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmdSetSDCard_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdSetSDCard.Click
 
         On Error Resume Next
 

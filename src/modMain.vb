@@ -11,7 +11,7 @@ Module modMain
 
     Public Declare Function SetSystemPowerState Lib _
     "Coredll.dll" _
-    (ByVal psState As String, _
+    (<MarshalAs(UnmanagedType.LPWStr)> ByVal psState As String, _
     ByVal StateFlags As Int32, _
     ByVal Options As Int32) As Int32
 
