@@ -387,16 +387,16 @@ Public Class frmMain
                 TmpValue = "Storage Card"
 
             End If
+        End If
+
+        ' "Storage Card" is always offered as a choice; a custom name is listed before it.
+        If TmpValue <> "Storage Card" Then
+            cbSDCard.Text = TmpValue
+            cbSDCard.Items.Add(TmpValue)
+            cbSDCard.Items.Add("Storage Card")
         Else
-            ' "Storage Card" is always offered as a choice; a custom name is listed before it.
-            If TmpValue <> "Storage Card" Then
-                cbSDCard.Text = TmpValue
-                cbSDCard.Items.Add(TmpValue)
-                cbSDCard.Items.Add("Storage Card")
-            Else
-                cbSDCard.Text = TmpValue
-                cbSDCard.Items.Add(TmpValue)
-            End If
+            cbSDCard.Text = TmpValue
+            cbSDCard.Items.Add(TmpValue)
         End If
 
         Return "\" + TmpValue + "\"
@@ -788,10 +788,10 @@ Public Class frmMain
 
         FileDialog.InitialDirectory = AppPath()
         FileDialog.Filter = "可执行文件(*.exe;*.lnk)|*.exe;*.lnk"
-        FileDialog.ShowDialog()
+        If FileDialog.ShowDialog() <> DialogResult.OK Then Exit Sub
 
-        ' The chosen path is stripped of nulls and spaces. An empty file name clears the box,
-        ' which makes cmdApply remove the Open value.
+        ' A cancelled dialog leaves the box as it was. The chosen path is stripped of nulls and
+        ' spaces. An empty file name clears the box, which makes cmdApply remove the Open value.
         If Replace(Trim(FileDialog.FileName), vbNullChar, "") <> "" Then
             txtLeftSoftApp.Text = Replace(Trim(FileDialog.FileName), vbNullChar, "")
         Else
@@ -804,7 +804,7 @@ Public Class frmMain
 
         FileDialog.InitialDirectory = AppPath()
         FileDialog.Filter = "可执行文件(*.exe;*.lnk)|*.exe;*.lnk"
-        FileDialog.ShowDialog()
+        If FileDialog.ShowDialog() <> DialogResult.OK Then Exit Sub
 
         If Replace(Trim(FileDialog.FileName), vbNullChar, "") <> "" Then
             txtRightSoftApp.Text = Replace(Trim(FileDialog.FileName), vbNullChar, "")
@@ -840,11 +840,10 @@ Public Class frmMain
         cmdSetGPRS.Enabled = False
 
         Dim TmpBytes As Byte() = My.Resources.GPRS_Set_CAB
-        WriteFile(TmpBytes, "\Temp\GPRSSet.cab")
 
-        ' With On Error Resume Next, a failed write raises nothing, so the file's presence is the
-        ' only sign the package was written.
-        If Not System.IO.File.Exists("\Temp\GPRSSet.cab") Then
+        ' With On Error Resume Next, a failed write raises nothing, so WriteFile's result is the
+        ' only sign the package was written whole.
+        If Not WriteFile(TmpBytes, "\Temp\GPRSSet.cab") Then
             MsgBox("移动GPRS安装文件释放失败！", MsgBoxStyle.Critical, "设置和优化")
         Else
             Me.Text = "正在设置GPRS"

@@ -75,8 +75,8 @@ Module modMain
     Declare Function CreateProcess Lib "coredll.dll" (<MarshalAs(UnmanagedType.VBByRefStr)> ByRef imageName As String, <MarshalAs(UnmanagedType.VBByRefStr)> ByRef cmdLine As String, ByVal lpProcessAttributes As IntPtr, ByVal lpThreadAttributes As IntPtr, ByVal boolInheritHandles As Int32, ByVal dwCreationFlags As Int32, ByVal lpEnvironment As IntPtr, ByVal lpszCurrentDir As IntPtr, ByRef si As STARTUPINFO, ByRef pi As PROCESS_INFORMATION) As Integer
 
     Function WriteFile(ByVal ByteToWrite() As Byte, ByVal FileName As String) As Boolean '二进制写文件
-        ' Any error skips to the next line, so the result depends only on whether the file exists
-        ' afterwards.
+        ' Any error skips to the next line, so the result is True only when no step failed and the
+        ' file exists afterwards.
         On Error Resume Next
         Dim Fs As FileStream '创建文件流
         WriteFile = False
@@ -88,7 +88,7 @@ Module modMain
         '释放该对象的所有资源，至关重要
         '不关闭程序将死掉
         Fs.Close()
-        If File.Exists(FileName) Then
+        If Err.Number = 0 And File.Exists(FileName) Then
             WriteFile = True
             Return WriteFile
         Else
@@ -110,8 +110,8 @@ Module modMain
         ret = CreateProcess(szExePath, cmdLine, IntPtr.Zero, IntPtr.Zero, 0, 0, IntPtr.Zero, IntPtr.Zero, si, pi)
         If ret <> 0 Then
             hProcess = pi.hProcess.ToInt32()
+            ' The process handle stays open for WaitForProcExit, which closes it.
             CloseHandle(pi.hThread)
-            CloseHandle(pi.hProcess)
             StartProcess = hProcess
         Else
             StartProcess = 0
@@ -156,10 +156,11 @@ Module modMain
     End Function
     Public Sub Wait(ByVal MillSecond As Integer)
         Dim StartTime As Long = GetTickCount()
-        Dim CurrentTime As Long
+        Dim CurrentTime As Long = StartTime
         ' DoEvents keeps the screen responsive during the pause; e.g. Wait(500) from tick 10000
-        ' loops until the tick count reaches 10500.
-        While CurrentTime < StartTime + MillSecond
+        ' loops until the tick count reaches 10500. The elapsed time is taken modulo 2^32, so a
+        ' negative or wrapping tick count still counts up from the start.
+        While ((CurrentTime - StartTime) And &HFFFFFFFFL) < MillSecond
             System.Windows.Forms.Application.DoEvents()
             CurrentTime = GetTickCount()
         End While
@@ -172,9 +173,9 @@ Module modMain
         InstCAB = False
         ' A missing package returns False without starting wceload.
         If Not File.Exists(CABFile) Then Return False
-        ' The leading space separates the program name from the arguments, and /noui installs
-        ' without prompts.
-        hproc = StartProcess("wceload.exe", " " + CABFile + " /noui")
+        ' The leading space separates the program name from the arguments, the quotes keep a path
+        ' with spaces as one argument, and /noui installs without prompts.
+        hproc = StartProcess("wceload.exe", " """ + CABFile + """ /noui")
         ret = WaitForProcExit(hproc)
         InstCAB = ret
 

@@ -11,10 +11,14 @@
 #include <time.h>
 
 #define MAX_ARGS 64
+#define MAX_HANDLES 64
 #define WAIT_OBJECT_0 0
 #define WAIT_FAILED (-1)
 
 extern char **environ;
+
+/* The children whose process handles are open; CloseHandle frees a slot. */
+static pid_t open_processes[MAX_HANDLES];
 
 typedef struct {
     intptr_t hProcess;
@@ -31,8 +35,9 @@ int32_t GetTickCount(void)
     return (int32_t)(now.tv_sec * 1000 + now.tv_nsec / 1000000);
 }
 
-/* Starts imageName, looked up on PATH, with the words of cmdLine as its arguments. The child's
- * id stands for both its process handle and its id. Returns 0 when it can't be started. */
+/* Starts imageName, looked up on PATH, with the words of cmdLine as its arguments; a word in
+ * double quotes may hold spaces. The child's id stands for both its process handle and its id.
+ * Returns 0 when it can't be started. */
 int32_t CreateProcess(const char *imageName, const char *cmdLine, void *processAttributes,
                       void *threadAttributes, int32_t inheritHandles, int32_t creationFlags,
                       void *environment, void *currentDir, void *si, PROCESS_INFORMATION *pi)
@@ -44,12 +49,28 @@ int32_t CreateProcess(const char *imageName, const char *cmdLine, void *processA
 
     argv[argc++] = (char *)imageName;
     snprintf(words, sizeof words, "%s", cmdLine ? cmdLine : "");
-    for (char *word = strtok(words, " \t"); word && argc <= MAX_ARGS; word = strtok(NULL, " \t"))
-        argv[argc++] = word;
+    for (char *p = words; argc <= MAX_ARGS;) {
+        while (*p == ' ' || *p == '\t')
+            p++;
+        if (!*p)
+            break;
+        int quoted = *p == '"';
+        p += quoted;
+        argv[argc++] = p;
+        while (*p && (quoted ? *p != '"' : *p != ' ' && *p != '\t'))
+            p++;
+        if (*p)
+            *p++ = '\0';
+    }
     argv[argc] = NULL;
 
     if (posix_spawnp(&pid, imageName, NULL, NULL, argv, environ) != 0)
         return 0;
+    for (int slot = 0; slot < MAX_HANDLES; slot++)
+        if (!open_processes[slot]) {
+            open_processes[slot] = pid;
+            break;
+        }
     pi->hProcess = pid;
     pi->hThread = 0;
     pi->dwProcessId = pid;
@@ -57,16 +78,30 @@ int32_t CreateProcess(const char *imageName, const char *cmdLine, void *processA
     return 1;
 }
 
-/* Waits for the child whose handle is given to end. */
+static pid_t *find_handle(intptr_t handle)
+{
+    for (int slot = 0; slot < MAX_HANDLES; slot++)
+        if (handle && open_processes[slot] == (pid_t)handle)
+            return &open_processes[slot];
+    return NULL;
+}
+
+/* Waits for the child whose open handle is given to end; a closed handle fails. */
 int32_t WaitForSingleObject(intptr_t handle, int32_t milliseconds)
 {
     int status;
+    if (!find_handle(handle))
+        return WAIT_FAILED;
     return waitpid((pid_t)handle, &status, 0) == (pid_t)handle ? WAIT_OBJECT_0 : WAIT_FAILED;
 }
 
-/* There is nothing to free. */
+/* Closes an open process handle; returns 0 for any other. */
 int32_t CloseHandle(intptr_t handle)
 {
+    pid_t *open = find_handle(handle);
+    if (!open)
+        return 0;
+    *open = 0;
     return 1;
 }
 

@@ -5,7 +5,7 @@ Imports System.Runtime.InteropServices
 ''' <summary>
 ''' Each test opens frmMain on the registry of its own run (HOME and MONO_REGISTRY_PATH), emptied
 ''' before the test. Message boxes are answered with Answer and what they said is kept in
-''' Messages; an open-file dialog chooses FileToChoose.
+''' Messages; an open-file dialog chooses FileToChoose, or is cancelled when that is empty.
 ''' </summary>
 Public MustInherit Class FormTest
     Implements IDisposable
@@ -76,7 +76,7 @@ Public MustInherit Class FormTest
             End If
         Next
         If FileToChoose IsNot Nothing AndAlso Form IsNot Nothing Then
-            Dim Open As Button = Field(Dialog(), GetType(FileDialog), "openSaveButton")
+            Dim Open As Button = Field(Dialog(), GetType(FileDialog), If(FileToChoose = "", "cancelButton", "openSaveButton"))
             If Open.FindForm() IsNot Nothing AndAlso Open.FindForm().Visible Then
                 CType(Field(Dialog(), GetType(FileDialog), "fileNameComboBox"), ComboBox).Text = FileToChoose
                 Open.PerformClick()
@@ -93,17 +93,18 @@ Public MustInherit Class FormTest
     <DllImport("libc")> Private Shared Function close(ByVal fd As Integer) As Integer
     End Function
 
-    ' What native code writes to standard error while the action runs.
-    Protected Shared Function NativeErrorOutput(ByVal action As Action) As String
+    ' What native code and the programs it starts write to a stream (1 output, 2 error) while the
+    ' action runs.
+    Protected Shared Function NativeOutput(ByVal stream As Integer, ByVal action As Action) As String
         Dim Path As String = IO.Path.GetTempFileName()
-        Dim Saved As Integer = dup(2)
+        Dim Saved As Integer = dup(stream)
         Dim Fd As Integer = OpenFile(Path, &H241, &O644) ' O_WRONLY Or O_CREAT Or O_TRUNC
-        dup2(Fd, 2)
+        dup2(Fd, stream)
         close(Fd)
         Try
             action()
         Finally
-            dup2(Saved, 2)
+            dup2(Saved, stream)
             close(Saved)
         End Try
         Return IO.File.ReadAllText(Path)

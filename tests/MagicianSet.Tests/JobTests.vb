@@ -139,6 +139,13 @@ Public Class JobTests
         Assert.Equal(Cab, IO.File.ReadAllBytes("\Temp\GPRSSet.cab"))
         Assert.Equal("设置和优化: GPRS设置已经完成。", Messages.Last())
 
+        ' A cabinet whose path holds a space, as on a storage card, installs too.
+        Dim Card As String = Environment.GetEnvironmentVariable("HOME") + "/Storage Card"
+        IO.Directory.CreateDirectory(Card)
+        IO.File.WriteAllBytes(Card + "/GPRSSet.cab", Cab)
+        Dim InstCAB As MethodInfo = GetType(frmMain).Assembly.GetType("MagicianSet.modMain").GetMethod("InstCAB")
+        Assert.Equal("wceload: installing " + Card + "/GPRSSet.cab /noui" + vbLf, NativeOutput(1, Sub() InstCAB.Invoke(Nothing, {Card + "/GPRSSet.cab"})))
+
         ' With no installer to start, the job says it failed.
         Dim Path As String = Environment.GetEnvironmentVariable("PATH")
         Environment.SetEnvironmentVariable("PATH", "/nonexistent")
@@ -205,6 +212,12 @@ Public Class JobTests
         Open()
         Assert.Equal("SD卡", Find(Of ComboBox)("cbSDCard").Text)
         Assert.Contains("SD卡", Find(Of ComboBox)("cbSDCard").Items.Cast(Of String))
+
+        ' With only the MMC profile named, the box shows that name.
+        HKLM.DeleteSubKey("System\StorageManager\Profiles\SDMMC")
+        Form.Dispose()
+        Open()
+        Assert.Equal("SD卡", Find(Of ComboBox)("cbSDCard").Text)
     End Sub
 
     <Fact>
@@ -230,6 +243,12 @@ Public Class JobTests
     <InlineData("cmdRightAppBrowse", "txtRightSoftApp")>
     Public Sub BrowseForProgram_PutsTheChosenPathInTheBox(ByVal button As String, ByVal box As String)
         Open()
+        ' A cancelled dialog keeps the program already in the box.
+        Find(Of TextBox)(box).Text = "\Windows\tmail.exe"
+        FileToChoose = ""
+        Click(button)
+        Assert.Equal("\Windows\tmail.exe", Find(Of TextBox)(box).Text)
+
         FileToChoose = GetType(frmMain).Assembly.Location
         Click(button)
         Assert.Equal("可执行文件(*.exe;*.lnk)|*.exe;*.lnk", Dialog().Filter)
@@ -242,7 +261,7 @@ Public Class JobTests
     Public Sub Restart_AsksThenResetsTheDevice(ByVal answer As String, ByVal resets As Boolean)
         Open()
         Me.Answer = answer
-        Dim Output As String = NativeErrorOutput(Sub() Form.Menu.MenuItems(0).PerformClick())
+        Dim Output As String = NativeOutput(2, Sub() Form.Menu.MenuItems(0).PerformClick())
         Assert.Equal("重启: 确认要重新启动?", Messages.Last())
         Assert.Equal(resets, Output.Contains("SetSystemPowerState: no named state, flags 0x800000, options 0x1000"))
     End Sub
