@@ -257,18 +257,16 @@ Public Class frmMain
 
         On Error Resume Next
 
-        Dim Ret As Integer = 0
-
         ' Unchecking deletes TBOpt and AutoSingleLineDatePlugin rather than zeroing them. Checking
         ' writes ShowTitleBarClock 0, TBOpt 1 and AutoSingleLineDatePlugin 1 together.
         If chkShowBatteryToday.Checked = False Then
-            Ret = cRegistry.CreateValueDWORD("HKLM", "Software\Microsoft\Shell", "ShowTitleBarClock", 1)
-            Ret = cRegistry.DeleteValue("HKLM", "Software\Microsoft\Shell", "TBOpt")
-            Ret = cRegistry.DeleteValue("HKLM", "Software\Microsoft\Today", "AutoSingleLineDatePlugin")
+            cRegistry.CreateValueDWORD("HKLM", "Software\Microsoft\Shell", "ShowTitleBarClock", 1)
+            cRegistry.DeleteValue("HKLM", "Software\Microsoft\Shell", "TBOpt")
+            cRegistry.DeleteValue("HKLM", "Software\Microsoft\Today", "AutoSingleLineDatePlugin")
         Else
-            Ret = cRegistry.CreateValueDWORD("HKLM", "Software\Microsoft\Shell", "ShowTitleBarClock", 0)
-            Ret = cRegistry.CreateValueDWORD("HKLM", "Software\Microsoft\Shell", "TBOpt", 1)
-            Ret = cRegistry.CreateValueDWORD("HKLM", "Software\Microsoft\Today", "AutoSingleLineDatePlugin", 1)
+            cRegistry.CreateValueDWORD("HKLM", "Software\Microsoft\Shell", "ShowTitleBarClock", 0)
+            cRegistry.CreateValueDWORD("HKLM", "Software\Microsoft\Shell", "TBOpt", 1)
+            cRegistry.CreateValueDWORD("HKLM", "Software\Microsoft\Today", "AutoSingleLineDatePlugin", 1)
         End If
 
         CheckBatteryToday()
@@ -299,12 +297,10 @@ Public Class frmMain
 
         On Error Resume Next
 
-        Dim Ret As Integer = 0
-
         If chkSip.Checked = True Then
-            Ret = cRegistry.CreateValueDWORD("HKCU", "ControlPanel\Sip", "TurnOffAutoDeploy", 1)
+            cRegistry.CreateValueDWORD("HKCU", "ControlPanel\Sip", "TurnOffAutoDeploy", 1)
         Else
-            Ret = cRegistry.CreateValueDWORD("HKCU", "ControlPanel\Sip", "TurnOffAutoDeploy", 0)
+            cRegistry.CreateValueDWORD("HKCU", "ControlPanel\Sip", "TurnOffAutoDeploy", 0)
         End If
 
         CheckSip()
@@ -407,7 +403,6 @@ Public Class frmMain
 
         On Error Resume Next
 
-        Dim ret As Integer = 0
         Dim OpMobile As String = ""
         Dim OpUnicom As String = ""
 
@@ -429,14 +424,14 @@ Public Class frmMain
             cRegistry.DeleteValue("HKLM", "Software\Microsoft\RIL\OperatorNames", "46000")
             cRegistry.DeleteValue("HKLM", "Software\Microsoft\RIL\OperatorNames", "46002")
         Else
-            ret = cRegistry.CreateValueString("HKLM", "Software\Microsoft\RIL\OperatorNames", "46000", OpMobile)
-            ret = cRegistry.CreateValueString("HKLM", "Software\Microsoft\RIL\OperatorNames", "46002", OpMobile)
+            cRegistry.CreateValueString("HKLM", "Software\Microsoft\RIL\OperatorNames", "46000", OpMobile)
+            cRegistry.CreateValueString("HKLM", "Software\Microsoft\RIL\OperatorNames", "46002", OpMobile)
         End If
 
         If OpUnicom = "[默认显示]" Then
             cRegistry.DeleteValue("HKLM", "Software\Microsoft\RIL\OperatorNames", "46001")
         Else
-            ret = cRegistry.CreateValueString("HKLM", "Software\Microsoft\RIL\OperatorNames", "46001", OpUnicom)
+            cRegistry.CreateValueString("HKLM", "Software\Microsoft\RIL\OperatorNames", "46001", OpUnicom)
         End If
 
         GetOperatorNames()
@@ -686,12 +681,10 @@ Public Class frmMain
 
     Private Sub chkTouch_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkTouch.Click
 
-        Dim Ret As Integer = 0
-
         If chkTouch.Checked = True Then
-            Ret = cRegistry.CreateValueDWORD("HKCU", "ControlPanel\Gestures\Touch", "Disabled", 1)
+            cRegistry.CreateValueDWORD("HKCU", "ControlPanel\Gestures\Touch", "Disabled", 1)
         Else
-            Ret = cRegistry.CreateValueDWORD("HKCU", "ControlPanel\Gestures\Touch", "Disabled", 0)
+            cRegistry.CreateValueDWORD("HKCU", "ControlPanel\Gestures\Touch", "Disabled", 0)
         End If
 
         CheckGestTouch()
@@ -719,8 +712,6 @@ Public Class frmMain
     End Sub
 
     Private Sub chkClearType_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkClearType.Click
-
-        Dim Ret As Integer = 0
 
         ' Only NoClearType differs between the two branches; OffOnRotation is set to 0 either way.
         If chkClearType.Checked = True Then
