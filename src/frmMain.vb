@@ -830,11 +830,9 @@ Public Class frmMain
         ' another install.
         cmdSetGPRS.Enabled = False
 
-        Dim TmpBytes As Byte() = My.Resources.GPRS_Set_CAB
-
         ' With On Error Resume Next, a failed write raises nothing, so WriteFile's result is the
         ' only sign the package was written whole.
-        If Not WriteFile(TmpBytes, "\Temp\GPRSSet.cab") Then
+        If Not WriteFile(My.Resources.GPRS_Set_CAB, "\Temp\GPRSSet.cab") Then
             MsgBox("移动GPRS安装文件释放失败！", MsgBoxStyle.Critical, "设置和优化")
         Else
             Me.Text = "正在设置GPRS"
@@ -843,9 +841,7 @@ Public Class frmMain
 
             ' A True result from InstCAB is reported as success; any other result shows the
             ' failure message.
-            Dim TmpRet As Boolean = InstCAB("\Temp\GPRSSet.cab")
-
-            If TmpRet = True Then
+            If InstCAB("\Temp\GPRSSet.cab") Then
                 Me.Text = "设置和优化"
                 MsgBox("GPRS设置已经完成。", MsgBoxStyle.Information, "设置和优化")
             Else

@@ -139,10 +139,8 @@ Module modMain
     End Function
 
     Public Sub SoftReset()
-        Dim psState As String 'STATE
-        psState = Nothing
         ' Nothing means no named state, so the reset flag selects the state.
-        SetSystemPowerState(psState, POWER_STATE_RESET, POWER_FORCE)
+        SetSystemPowerState(Nothing, POWER_STATE_RESET, POWER_FORCE)
     End Sub
     Public Function AppPath() As String
         Dim app As String = Reflection.Assembly.GetExecutingAssembly.GetName.CodeBase
@@ -168,7 +166,6 @@ Module modMain
 
     Public Function InstCAB(ByVal CABFile As String) As Boolean
         On Error Resume Next
-        Dim ret As Boolean
         Dim hproc As Integer
         InstCAB = False
         ' A missing package returns False without starting wceload.
@@ -176,8 +173,7 @@ Module modMain
         ' The leading space separates the program name from the arguments, the quotes keep a path
         ' with spaces as one argument, and /noui installs without prompts.
         hproc = StartProcess("wceload.exe", " """ + CABFile + """ /noui")
-        ret = WaitForProcExit(hproc)
-        InstCAB = ret
+        InstCAB = WaitForProcExit(hproc)
 
     End Function
 End Module
