@@ -487,8 +487,8 @@ Public Class frmMain
             Ret = cRegistry.CreateValueString("HKLM", "System\StorageManager\Profiles\SDMMC", "Folder", SDCardName)
             Ret = cRegistry.CreateValueString("HKLM", "System\StorageManager\Profiles\MMC", "Folder", SDCardName)
 
-            ' Only the return code of the MMC write decides the result; 0 counts as success.
-            If Ret = 0 Then
+            ' Only the return code of the MMC write decides the result; ERROR_SUCCESS counts as success.
+            If Ret = ERROR_SUCCESS Then
                 Return True
             Else
                 Return False

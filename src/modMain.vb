@@ -129,7 +129,7 @@ Module modMain
         CloseHandle(hProcess)
         ' Only WAIT_OBJECT_0 (0) counts as success, so WAIT_FAILED (-1) or any other result
         ' returns False.
-        If 0 <> retval Then
+        If retval <> WAIT_OBJECT_0 Then
             WaitForProcExit = False
             Return WaitForProcExit
         Else
