@@ -80,8 +80,10 @@ int32_t CreateProcess(const char *imageName, const char *cmdLine, void *processA
 
 static pid_t *find_handle(intptr_t handle)
 {
+    if (!handle)
+        return NULL;
     for (int slot = 0; slot < MAX_HANDLES; slot++)
-        if (handle && open_processes[slot] == (pid_t)handle)
+        if (open_processes[slot] == (pid_t)handle)
             return &open_processes[slot];
     return NULL;
 }
